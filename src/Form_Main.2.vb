@@ -606,9 +606,9 @@ Partial Public Class Form_Main
         BackgroundWorker_SetPerms.ReportProgress(40, "Crafting custom command options... please wait")
 
         Dim myExeStr As String
-        ' Chr(34) puts the full path in double quotes so that a working folder containing spaces
-        ' still parses as one argument.
-        myExeStr = Chr(34) & gvWorkingDir & "\subinacl.exe" & Chr(34)
+        ' StartInfo.FileName takes the bare path, not a command line, so it needs no quotes even
+        ' when the working folder contains spaces.
+        myExeStr = gvWorkingDir & "\subinacl.exe"
 
         Dim myOptionsStr As String
         myOptionsStr = ""
