@@ -251,6 +251,7 @@ Partial Public Class Form_Main
             ' eRequisitions is selected. Only Temp_Product_Detected is set here. It later decides
             ' whether the FE path is read and counts toward the any-product check.
             Temp_Product_Detected = CheckInstalledProducts(gvGUID_FE1, "The Financial / Education Edge")
+            If Not Temp_Product_Detected Then Temp_Product_Detected = CheckInstalledProducts(gvGUID_FE2, "The Financial / Education Edge")
         End If
 
         ' START RAISER'S EDGE
@@ -338,6 +339,7 @@ Partial Public Class Form_Main
                 ' below. If FE was already checked through FAWeb, NetClassroom or eRequisitions,
                 ' this second check replaces that result.
                 If Not gvProduct_FE Then Temp_Product_Detected = CheckInstalledProducts(gvGUID_FE1, "The Financial / Education Edge")
+                If Not (gvProduct_FE Or Temp_Product_Detected) Then Temp_Product_Detected = CheckInstalledProducts(gvGUID_FE2, "The Financial / Education Edge")
             End If
 
         End If

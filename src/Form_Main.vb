@@ -365,9 +365,9 @@ Partial Public Class Form_Main
         ' Nothing = "" is True in Visual Basic, so a missing key and an empty DisplayName are both
         ' treated as not installed.
         If valPRODxLocation = "" Then
-            ' A missing gvGUID_BBNC1 is not reported and does not set gvErrorsEncountered; the
-            ' function just returns False.
-            If Not (registryGUID = gvGUID_BBNC1) Then
+            ' A missing gvGUID_BBNC1 or gvGUID_FE1 is not reported and does not set
+            ' gvErrorsEncountered; the function just returns False, and the second GUID is checked.
+            If Not (registryGUID = gvGUID_BBNC1 Or registryGUID = gvGUID_FE1) Then
                 gvErrorsEncountered = True
                 gvStatusText = gvStatusText & vbCrLf & vbTab & "*** Fatal Error: " & ProductName & " is not installed or has not been detected ***"
                 gvProductInstalled = False

@@ -67,8 +67,8 @@ Public MustInherit Class WizardTest
     End Sub
 
     ''' <summary>FE/EE registered under gvGUID_FE1 (or the given GUID), installed in Root\FE.</summary>
-    Protected Sub SeedFE(Optional ByVal guid As String = "{84E36537-CDE4-4F17-9531-AFEEBBEF312E}")
-        Reg(Uninstall & guid, "DisplayName", "The Financial Edge")
+    Protected Sub SeedFE(Optional ByVal guid As String = Nothing)
+        Reg(Uninstall & If(guid, gvGUID_FE1), "DisplayName", "The Financial Edge")
         Reg("SOFTWARE\Eltelix\AFNINI\The Financial Edge\General", "SystemPath", Root & "\FE\")
         Folders("FE", "FE\SysDB")
     End Sub
@@ -91,10 +91,11 @@ Public MustInherit Class WizardTest
     End Function
 
     ''' <summary>
-    ''' Goes to Step 2 with the products ("FE RE ..."), lets options set Step 2, presses Next and
-    ''' waits for the system check to end.
+    ''' Starts afresh, goes to Step 2 with the products ("FE RE ..."), lets options set Step 2,
+    ''' presses Next and waits for the system check to end.
     ''' </summary>
     Protected Function RunCheck(ByVal products As String, Optional ByVal options As Action(Of Form_Main) = Nothing, Optional ByVal shown As Boolean = True) As Form_Main
+        ResetGlobals()
         Dim wizard As Form_Main = Start(shown)
         Click(wizard.Button_Next1)
         For Each product In products.Split(" "c)
