@@ -37,7 +37,7 @@ Public Class SetPermissionsTests
             "CommonFilesDir={Root}\Common Files", "PermUserName=Builtin\Users", "InstallPath_FAWebClassDocs={Root}\ClassDocs",
             "InstallPath_NCDropbox={Root}\Dropbox", "Log_AllFile={Root}\changes.txt", "Log_ErrFile={Root}\errors.txt"}
         For Each setting In defaults.Concat({"FE", "FAWeb", "BBWebClient", "NC", "RE", "REWeb", "eReq", "TRE"}.Select(Function(p) "InstallPath_" & p & "={Root}\" & p)).Concat(settings)
-            Dim field As FieldInfo = GetType(Form_Main).Assembly.GetType("PermFlashNTFS.modGlobals").GetField("gv" & setting.Split("="c)(0), BindingFlags.Static Or BindingFlags.NonPublic)
+            Dim field As FieldInfo = GetType(modGlobals).GetField("gv" & setting.Split("="c)(0), BindingFlags.Static Or BindingFlags.NonPublic)
             field.SetValue(Nothing, Convert.ChangeType(setting.Substring(setting.IndexOf("="c) + 1).Replace("{Root}", Root), field.FieldType))
         Next
         File.Delete(Root & "\changes.txt")

@@ -16,7 +16,7 @@ Public MustInherit Class WizardTest
 
     Protected Const Uninstall As String = "SOFTWARE\Microsoft\Windows\CurrentVersion\Uninstall\"
     Private Shared ReadOnly StartGlobals As Dictionary(Of FieldInfo, Object) =
-        GetType(Form_Main).Assembly.GetType("PermFlashNTFS.modGlobals").GetFields(BindingFlags.Static Or BindingFlags.NonPublic).ToDictionary(Function(g) g, Function(g) g.GetValue(Nothing))
+        GetType(modGlobals).GetFields(BindingFlags.Static Or BindingFlags.NonPublic).ToDictionary(Function(g) g, Function(g) g.GetValue(Nothing))
     Protected ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "pf" & Guid.NewGuid().ToString("N"))
     Private ReadOnly CreatedKeys As New List(Of String)
     Private ReadOnly Forms As New List(Of Form)
