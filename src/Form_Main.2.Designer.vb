@@ -737,7 +737,7 @@ Partial Class Form_Main
         Me.SaveFileDialog_LogAll.DefaultExt = "log"
         Me.SaveFileDialog_LogAll.FileName = "PermFlash NTFS ChangeLog.txt"
         Me.SaveFileDialog_LogAll.Filter = "Text files (*.txt)|*.txt|Log files (*.log)|*.log|All files (*.*)|*.*"
-        Me.SaveFileDialog_LogAll.InitialDirectory = "%UserProfile%\Desktop"
+        Me.SaveFileDialog_LogAll.InitialDirectory = TrimTrailingBackslash(System.Environment.GetEnvironmentVariable("UserProfile")) & "\Desktop"
         Me.SaveFileDialog_LogAll.Title = "Save Change File As..."
         '
         'SaveFileDialog_LogErr
@@ -745,7 +745,7 @@ Partial Class Form_Main
         Me.SaveFileDialog_LogErr.DefaultExt = "log"
         Me.SaveFileDialog_LogErr.FileName = "PermFlash NTFS ErrorLog.txt"
         Me.SaveFileDialog_LogErr.Filter = "Text files (*.txt)|*.txt|Log files (*.log)|*.log|All files (*.*)|*.*"
-        Me.SaveFileDialog_LogErr.InitialDirectory = "%UserProfile%\Desktop"
+        Me.SaveFileDialog_LogErr.InitialDirectory = TrimTrailingBackslash(System.Environment.GetEnvironmentVariable("UserProfile")) & "\Desktop"
         Me.SaveFileDialog_LogErr.Title = "Save Error File As..."
         '
         'Panel5

@@ -470,7 +470,8 @@ Partial Public Class Form_Main
                             ' Path=" and adding 6 skips those six characters, so Strings.Right
                             ' keeps C:\Web\FAWeb7" with its quote. Its last 8 characters are
                             ' \FAWeb7", so the line is accepted, and Strings.Left drops the quote
-                            ' to give C:\Web\FAWeb7. Any text after the closing quote makes the
+                            ' to give C:\Web\FAWeb7. Path="C:\Web\FAWeb7\" passes too, and its backslash
+                            ' is trimmed with the others below. Any text after the closing quote makes the
                             ' end test fail and the line is ignored. Each accepted line overwrites
                             ' the path, so the last match in the file wins.
                             Temp_MetabaseLine = objReader.ReadLine()
@@ -484,7 +485,7 @@ Partial Public Class Form_Main
                                     'cut everything left of Path=" and the "
                                     Temp_MetabaseLine = Strings.Right(Temp_MetabaseLine, Temp_MetabaseLine.Length - (Temp_MetabaseLine.IndexOf("Path=""") + 6))
                                     'does the end of the remaining text end with "\FAWeb7"? if no, something may have changed in future version of FAWeb
-                                    If Strings.Right(Temp_MetabaseLine, 8) = "\FAWeb7""" Then
+                                    If Strings.Right(Temp_MetabaseLine, 8) = "\FAWeb7""" Or Strings.Right(Temp_MetabaseLine, 9) = "\FAWeb7\""" Then
                                         'cut the trailing quote
                                         gvInstallPath_FAWeb = Strings.Left(Temp_MetabaseLine, Temp_MetabaseLine.Length - 1)
                                     End If
@@ -494,7 +495,7 @@ Partial Public Class Form_Main
                                     ' \BBWebClient" with its closing quote. A line that names both
                                     ' FAWeb7 and BBWebClient is handled only by the FAWeb7 branch.
                                     Temp_MetabaseLine = Strings.Right(Temp_MetabaseLine, Temp_MetabaseLine.Length - (Temp_MetabaseLine.IndexOf("Path=""") + 6))
-                                    If Strings.Right(Temp_MetabaseLine, 13) = "\BBWebClient""" Then
+                                    If Strings.Right(Temp_MetabaseLine, 13) = "\BBWebClient""" Or Strings.Right(Temp_MetabaseLine, 14) = "\BBWebClient\""" Then
                                         gvInstallPath_BBWebClient = Strings.Left(Temp_MetabaseLine, Temp_MetabaseLine.Length - 1)
                                         ' Temp_Version_WMI_Location tracks where BBWebClient came
                                         ' from. It is kept apart from
@@ -637,7 +638,7 @@ Partial Public Class Form_Main
                                     'cut everything left of Path=" and the "
                                     Temp_MetabaseLine = Strings.Right(Temp_MetabaseLine, Temp_MetabaseLine.Length - (Temp_MetabaseLine.IndexOf("Path=""") + 6))
                                     'does the end of the remaining text end with "\NC7"?
-                                    If Strings.Right(Temp_MetabaseLine, 5) = "\NC7""" Then
+                                    If Strings.Right(Temp_MetabaseLine, 5) = "\NC7""" Or Strings.Right(Temp_MetabaseLine, 6) = "\NC7\""" Then
                                         ' 5 is the length of \NC7" with its closing quote, and
                                         ' Strings.Left drops that quote as in the FAWeb parse.
                                         gvInstallPath_NC = Strings.Left(Temp_MetabaseLine, Temp_MetabaseLine.Length - 1)
@@ -645,7 +646,7 @@ Partial Public Class Form_Main
                                 ElseIf InStr(Temp_MetabaseLine, "BBWebClient") Then
                                     'get BBWebClient too
                                     Temp_MetabaseLine = Strings.Right(Temp_MetabaseLine, Temp_MetabaseLine.Length - (Temp_MetabaseLine.IndexOf("Path=""") + 6))
-                                    If Strings.Right(Temp_MetabaseLine, 13) = "\BBWebClient""" Then
+                                    If Strings.Right(Temp_MetabaseLine, 13) = "\BBWebClient""" Or Strings.Right(Temp_MetabaseLine, 14) = "\BBWebClient\""" Then
                                         gvInstallPath_BBWebClient = Strings.Left(Temp_MetabaseLine, Temp_MetabaseLine.Length - 1)
                                         Temp_Version_WMI_Location = "[MET]"
                                     End If
@@ -827,7 +828,7 @@ Partial Public Class Form_Main
                                     'cut everything left of Path=" and the "
                                     Temp_MetabaseLine = Strings.Right(Temp_MetabaseLine, Temp_MetabaseLine.Length - (Temp_MetabaseLine.IndexOf("Path=""") + 6))
                                     'does the end of the remaining text end with "\REWeb70"?
-                                    If Strings.Right(Temp_MetabaseLine, 9) = "\REWeb70""" Then
+                                    If Strings.Right(Temp_MetabaseLine, 9) = "\REWeb70""" Or Strings.Right(Temp_MetabaseLine, 10) = "\REWeb70\""" Then
                                         ' 9 is the length of \REWeb70" with its closing quote.
                                         gvInstallPath_REWeb = Strings.Left(Temp_MetabaseLine, Temp_MetabaseLine.Length - 1)
                                     End If
@@ -921,7 +922,7 @@ Partial Public Class Form_Main
                                     'cut everything left of Path=" and the "
                                     Temp_MetabaseLine = Strings.Right(Temp_MetabaseLine, Temp_MetabaseLine.Length - (Temp_MetabaseLine.IndexOf("Path=""") + 6))
                                     'does the end of the remaining text end with "\eRequisitions"?
-                                    If Strings.Right(Temp_MetabaseLine, 15) = "\eRequisitions""" Then
+                                    If Strings.Right(Temp_MetabaseLine, 15) = "\eRequisitions""" Or Strings.Right(Temp_MetabaseLine, 16) = "\eRequisitions\""" Then
                                         ' 15 is the length of \eRequisitions" with its closing
                                         ' quote. The WMI query above only requires a name ending
                                         ' in Requisitions.

@@ -15,7 +15,7 @@ Partial Public Class Form_Main
         Else
             gvInstallpath_WebProdTemp = ""
         End If
-        FolderBrowserDialog_WebProducts.SelectedPath = 0  'reset so it prompts each time without remembering last selection
+        FolderBrowserDialog_WebProducts.SelectedPath = ""  'reset so it prompts each time without remembering last selection
     End Sub
 
     'shows progress through the system check as it takes place
