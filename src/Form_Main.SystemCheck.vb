@@ -9,7 +9,7 @@ Partial Public Class Form_Main
     '   Each time the utility runs, all tests need to be run because each run should start out fresh
 
         'Variable declaration
-        Dim Temp_Product_Detected, Temp_Product_RE, Temp_Product_TRE As Boolean
+        Dim Temp_Product_FE, Temp_Product_RE, Temp_Product_TRE As Boolean
         Dim Temp_Product_FAWeb, Temp_Product_NC, Temp_Product_RE_Anywhere, Temp_Product_eReq, Temp_Product_BBNC, Temp_OCC_Detected As Boolean
         Temp_Product_FAWeb = False
         Temp_Product_NC = False
@@ -18,11 +18,11 @@ Partial Public Class Form_Main
         Temp_Product_BBNC = False
         Temp_OCC_Detected = False
 
-        Dim Temp_REG_Version_String, Temp_Version_WMI_Location, Temp_MetabaseLine, Temp_Site_Location_Discovered As String
+        Dim Temp_REG_Version_String, Temp_WebClient_Location_Discovered, Temp_MetabaseLine, Temp_Site_Location_Discovered As String
         Temp_REG_Version_String = ""
         Temp_MetabaseLine = ""
         Temp_Site_Location_Discovered = ""
-        Temp_Version_WMI_Location = ""
+        Temp_WebClient_Location_Discovered = ""
 
         'Set default value of global variables
         gvInstallPath_FE = ""
@@ -40,7 +40,7 @@ Partial Public Class Form_Main
         gvInstallPath_BBNC_NetCommunity = ""
         gvInstallPath_BBNC_PluginService = ""
         gvInstallPath_BBNC_RE7Service = ""
-        gvInstallpath_WebProdTemp = ""
+        gvInstallPath_WebProdTemp = ""
         gvInstallVersion_FAWeb = ""
         gvInstallVersion_NC = ""
         gvInstallVersion_BBNC = ""
@@ -248,10 +248,10 @@ Partial Public Class Form_Main
 
         If gvProduct_FE Or gvProduct_FAWeb Or gvProduct_NC Or gvProduct_eReq Then
             ' The Financial / Education Edge is also looked up when FAWeb, NetClassroom or
-            ' eRequisitions is selected. Only Temp_Product_Detected is set here. It later decides
+            ' eRequisitions is selected. Only Temp_Product_FE is set here. It later decides
             ' whether the FE path is read and counts toward the any-product check.
-            Temp_Product_Detected = CheckInstalledProducts(gvGUID_FE1, "The Financial / Education Edge")
-            If Not Temp_Product_Detected Then Temp_Product_Detected = CheckInstalledProducts(gvGUID_FE2, "The Financial / Education Edge")
+            Temp_Product_FE = CheckInstalledProducts(gvGUID_FE1, "The Financial / Education Edge")
+            If Not Temp_Product_FE Then Temp_Product_FE = CheckInstalledProducts(gvGUID_FE2, "The Financial / Education Edge")
         End If
 
         ' START RAISER'S EDGE
@@ -338,8 +338,8 @@ Partial Public Class Form_Main
                 ' When OCC is found and FE was not selected, FE is looked up so its path is read
                 ' below. If FE was already checked through FAWeb, NetClassroom or eRequisitions,
                 ' this second check replaces that result.
-                If Not gvProduct_FE Then Temp_Product_Detected = CheckInstalledProducts(gvGUID_FE1, "The Financial / Education Edge")
-                If Not (gvProduct_FE Or Temp_Product_Detected) Then Temp_Product_Detected = CheckInstalledProducts(gvGUID_FE2, "The Financial / Education Edge")
+                If Not gvProduct_FE Then Temp_Product_FE = CheckInstalledProducts(gvGUID_FE1, "The Financial / Education Edge")
+                If Not (gvProduct_FE Or Temp_Product_FE) Then Temp_Product_FE = CheckInstalledProducts(gvGUID_FE2, "The Financial / Education Edge")
             End If
 
         End If
@@ -352,7 +352,7 @@ Partial Public Class Form_Main
         gvStatusText = gvStatusText & vbCrLf & vbCrLf & "Retrieving installation details for selected/installed Eltelix product(s)..."
 
         'FE / EE
-        If Temp_Product_Detected Then
+        If Temp_Product_FE Then
             'decide if OS if 32/64 bit and get Program Path from registry
             If gvOS_64bit Then
                 gvInstallPath_FE = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Wow6432Node\Eltelix\AFNINI\The Financial Edge\General", "SystemPath", Nothing)
@@ -444,7 +444,7 @@ Partial Public Class Form_Main
                     ' MetaBase.xml search or the manual prompt overwrites the tag. If several
                     ' virtual directories match, the last one returned wins.
                     Temp_Site_Location_Discovered = "[WMI]"
-                    Temp_Version_WMI_Location = "[WMI]"
+                    Temp_WebClient_Location_Discovered = "[WMI]"
                 Catch ex As Exception
                     ' BBWebClient is cleared as well, so a half-finished WMI result is never kept.
                     ' The MetaBase.xml search runs only when the FAWeb path is empty. If FAWeb was
@@ -497,11 +497,9 @@ Partial Public Class Form_Main
                                     Temp_MetabaseLine = Strings.Right(Temp_MetabaseLine, Temp_MetabaseLine.Length - (Temp_MetabaseLine.IndexOf("Path=""") + 6))
                                     If Strings.Right(Temp_MetabaseLine, 13) = "\BBWebClient""" Or Strings.Right(Temp_MetabaseLine, 14) = "\BBWebClient\""" Then
                                         gvInstallPath_BBWebClient = Strings.Left(Temp_MetabaseLine, Temp_MetabaseLine.Length - 1)
-                                        ' Temp_Version_WMI_Location tracks where BBWebClient came
-                                        ' from. It is kept apart from
-                                        ' Temp_Site_Location_Discovered because the two paths can
-                                        ' be found by different routes.
-                                        Temp_Version_WMI_Location = "[MET]"
+                                        ' This is kept apart from Temp_Site_Location_Discovered
+                                        ' because the two paths can be found by different routes.
+                                        Temp_WebClient_Location_Discovered = "[MET]"
                                     End If
                                 End If
                             End If
@@ -528,25 +526,25 @@ Partial Public Class Form_Main
                 FolderBrowserDialog_WebProducts.Description = "Please navigate to the ""FAWeb7"" directory. This is the folder where Faculty Access for the Web is installed to."
 
                 'open a new thread for the FolderBrowserDialog
-                Dim doMainThread As New Threading.Thread(AddressOf ThreadProc)
+                Dim FolderPromptThread As New Threading.Thread(AddressOf ThreadProc)
                 ' A FolderBrowserDialog needs a single-threaded apartment, and this
                 ' BackgroundWorker runs on a pool thread whose apartment cannot be changed, so the
                 ' prompt gets its own STA thread. SetApartmentState must come before Start,
                 ' because calling it on a started thread throws.
-                doMainThread.SetApartmentState(Threading.ApartmentState.STA)
-                doMainThread.Start()
+                FolderPromptThread.SetApartmentState(Threading.ApartmentState.STA)
+                FolderPromptThread.Start()
 
                 'wait for the thread to complete
-                While doMainThread.ThreadState = ThreadState.Running
+                While FolderPromptThread.ThreadState = ThreadState.Running
                     ' This polls every 500 ms until the prompt thread leaves the Running state,
                     ' which blocks the worker, so no progress is reported while the installer
-                    ' browses. The chosen folder is then read from gvInstallpath_WebProdTemp,
+                    ' browses. The chosen folder is then read from gvInstallPath_WebProdTemp,
                     ' which every prompt in this method shares.
                     Thread.Sleep(500)
                 End While
 
                 'set global variable here
-                gvInstallPath_FAWeb = gvInstallpath_WebProdTemp
+                gvInstallPath_FAWeb = gvInstallPath_WebProdTemp
 
                 'set value for locating value
                 Temp_Site_Location_Discovered = "[MAN]"
@@ -609,7 +607,7 @@ Partial Public Class Form_Main
                         gvInstallPath_BBWebClient = temp_ObjItem.PATH
                     Next
                     Temp_Site_Location_Discovered = "[WMI]"
-                    Temp_Version_WMI_Location = "[WMI]"
+                    Temp_WebClient_Location_Discovered = "[WMI]"
                 Catch ex As Exception
                     ' This Catch also clears a BBWebClient path already found in the FAWeb
                     ' section, since both sections write the same global.
@@ -648,7 +646,7 @@ Partial Public Class Form_Main
                                     Temp_MetabaseLine = Strings.Right(Temp_MetabaseLine, Temp_MetabaseLine.Length - (Temp_MetabaseLine.IndexOf("Path=""") + 6))
                                     If Strings.Right(Temp_MetabaseLine, 13) = "\BBWebClient""" Or Strings.Right(Temp_MetabaseLine, 14) = "\BBWebClient\""" Then
                                         gvInstallPath_BBWebClient = Strings.Left(Temp_MetabaseLine, Temp_MetabaseLine.Length - 1)
-                                        Temp_Version_WMI_Location = "[MET]"
+                                        Temp_WebClient_Location_Discovered = "[MET]"
                                     End If
                                 End If
                             End If
@@ -672,17 +670,17 @@ Partial Public Class Form_Main
                 FolderBrowserDialog_WebProducts.Description = "Please navigate to the ""NC7"" directory. This is the folder where NetClassroom is installed to."
 
                 'open a new thread for the FolderBrowserDialog
-                Dim doMainThread As New Threading.Thread(AddressOf ThreadProc)
-                doMainThread.SetApartmentState(Threading.ApartmentState.STA)
-                doMainThread.Start()
+                Dim FolderPromptThread As New Threading.Thread(AddressOf ThreadProc)
+                FolderPromptThread.SetApartmentState(Threading.ApartmentState.STA)
+                FolderPromptThread.Start()
 
                 'wait for the thread to complete
-                While doMainThread.ThreadState = ThreadState.Running
+                While FolderPromptThread.ThreadState = ThreadState.Running
                     Thread.Sleep(500)
                 End While
 
                 'set global variable here
-                gvInstallPath_NC = gvInstallpath_WebProdTemp
+                gvInstallPath_NC = gvInstallPath_WebProdTemp
 
                 'set value for locating value
                 Temp_Site_Location_Discovered = "[MAN]"
@@ -691,12 +689,12 @@ Partial Public Class Form_Main
             ' This is True when the FAWeb section did not already supply the Class Documents path,
             ' so NetClassroom reads that path itself. Here a missing path is reported as
             ' non-fatal, while the FAWeb section treats the same gap as fatal.
-            Dim Temp_Fatal_Error_No_Class_Docs_NC As Boolean = False
+            Dim Temp_NC_Reads_Class_Docs As Boolean = False
             'decide if OS if 32/64 bit and get Class Documents / Dropbox location from registry
             If gvOS_64bit Then
                 'class docs
                 If gvInstallPath_FAWebClassDocs = "" Then
-                    Temp_Fatal_Error_No_Class_Docs_NC = True
+                    Temp_NC_Reads_Class_Docs = True
                     ' This is read only when the FAWeb section left the Class Documents path
                     ' empty.
                     gvInstallPath_FAWebClassDocs = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Wow6432Node\Eltelix\FAWeb7", "ClassDocsPath", Nothing)
@@ -710,7 +708,7 @@ Partial Public Class Form_Main
             Else
                 'class docs
                 If gvInstallPath_FAWebClassDocs = "" Then
-                    Temp_Fatal_Error_No_Class_Docs_NC = True
+                    Temp_NC_Reads_Class_Docs = True
                     gvInstallPath_FAWebClassDocs = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Eltelix\FAWeb7", "ClassDocsPath", Nothing)
                 End If
                 gvInstallVersion_NC = Mid(My.Computer.Registry.GetValue(gvInstallRegistryLocationx86 & gvGUID_NC, "DisplayVersion", Nothing), 1, 4)
@@ -727,7 +725,7 @@ Partial Public Class Form_Main
             End If
 
             'error checking for ClassDocs is noncritical; don't make a fatal error over this, but make a very visible note (asterisks)
-            If Temp_Fatal_Error_No_Class_Docs_NC Then
+            If Temp_NC_Reads_Class_Docs Then
                 If gvInstallPath_FAWebClassDocs = "" Then
                     gvStatusText = gvStatusText & vbCrLf & vbTab & "*** Non-Fatal Error: Unable to detect location for the Faculty Access for the Web ""Class Documents"" folder. Utility will continue, but permissions to that location may need to be manually set. ***"
                 Else
@@ -760,20 +758,20 @@ Partial Public Class Form_Main
                 FolderBrowserDialog_WebProducts.Description = "Please navigate to the ""BBWebClient"" directory. This is the folder used by Faculty Access for the Web and/or NetClassroom."
 
                 'open a new thread for the FolderBrowserDialog
-                Dim doMainThread As New Threading.Thread(AddressOf ThreadProc)
-                doMainThread.SetApartmentState(Threading.ApartmentState.STA)
-                doMainThread.Start()
+                Dim FolderPromptThread As New Threading.Thread(AddressOf ThreadProc)
+                FolderPromptThread.SetApartmentState(Threading.ApartmentState.STA)
+                FolderPromptThread.Start()
 
                 'wait for the thread to complete
-                While doMainThread.ThreadState = ThreadState.Running
+                While FolderPromptThread.ThreadState = ThreadState.Running
                     Thread.Sleep(500)
                 End While
 
                 'set global variable here
-                gvInstallPath_BBWebClient = gvInstallpath_WebProdTemp
+                gvInstallPath_BBWebClient = gvInstallPath_WebProdTemp
 
                 'set value for locating value
-                Temp_Version_WMI_Location = "[MAN]"
+                Temp_WebClient_Location_Discovered = "[MAN]"
             End If
 
             'test for errors, remove trailing backslash
@@ -782,7 +780,7 @@ Partial Public Class Form_Main
                 gvErrorsEncountered = True
             Else
                 gvInstallPath_BBWebClient = TrimTrailingBackslash(gvInstallPath_BBWebClient)
-                gvStatusText = gvStatusText & vbCrLf & vbTab & Temp_Version_WMI_Location & " BBWebClient was detected at location " & gvInstallPath_BBWebClient
+                gvStatusText = gvStatusText & vbCrLf & vbTab & Temp_WebClient_Location_Discovered & " BBWebClient was detected at location " & gvInstallPath_BBWebClient
             End If
         End If
         BackgroundWorker_CheckSystem.ReportProgress(87, gvStatusText)
@@ -853,17 +851,17 @@ Partial Public Class Form_Main
                 FolderBrowserDialog_WebProducts.Description = "Please navigate to the ""REWeb70"" directory. This is the folder where RE:Anywhere is installed to."
 
                 'open a new thread for the FolderBrowserDialog
-                Dim doMainThread As New Threading.Thread(AddressOf ThreadProc)
-                doMainThread.SetApartmentState(Threading.ApartmentState.STA)
-                doMainThread.Start()
+                Dim FolderPromptThread As New Threading.Thread(AddressOf ThreadProc)
+                FolderPromptThread.SetApartmentState(Threading.ApartmentState.STA)
+                FolderPromptThread.Start()
 
                 'wait for the thread to complete
-                While doMainThread.ThreadState = ThreadState.Running
+                While FolderPromptThread.ThreadState = ThreadState.Running
                     Thread.Sleep(500)
                 End While
 
                 'set global variable here
-                gvInstallPath_REWeb = gvInstallpath_WebProdTemp
+                gvInstallPath_REWeb = gvInstallPath_WebProdTemp
 
                 'set value for locating value
                 Temp_Site_Location_Discovered = "[MAN]"
@@ -947,17 +945,17 @@ Partial Public Class Form_Main
                 FolderBrowserDialog_WebProducts.Description = "Please navigate to the ""Requisitions"" directory. This is the folder where eRequisitions is installed to."
 
                 'open a new thread for the FolderBrowserDialog
-                Dim doMainThread As New Threading.Thread(AddressOf ThreadProc)
-                doMainThread.SetApartmentState(Threading.ApartmentState.STA)
-                doMainThread.Start()
+                Dim FolderPromptThread As New Threading.Thread(AddressOf ThreadProc)
+                FolderPromptThread.SetApartmentState(Threading.ApartmentState.STA)
+                FolderPromptThread.Start()
 
                 'wait for the thread to complete
-                While doMainThread.ThreadState = ThreadState.Running
+                While FolderPromptThread.ThreadState = ThreadState.Running
                     Thread.Sleep(500)
                 End While
 
                 'set global variable here
-                gvInstallPath_eReq = gvInstallpath_WebProdTemp
+                gvInstallPath_eReq = gvInstallPath_WebProdTemp
 
                 'set value for locating value
                 Temp_Site_Location_Discovered = "[MAN]"
@@ -1076,7 +1074,7 @@ Partial Public Class Form_Main
         BackgroundWorker_CheckSystem.ReportProgress(96, gvStatusText)
 
         'show an error message if no installations found
-        If Temp_Product_Detected = False And Temp_Product_RE = False And Temp_Product_TRE = False And Temp_Product_FAWeb = False And Temp_Product_NC = False And Temp_Product_RE_Anywhere = False And Temp_Product_eReq = False And Temp_Product_BBNC = False Then
+        If Temp_Product_FE = False And Temp_Product_RE = False And Temp_Product_TRE = False And Temp_Product_FAWeb = False And Temp_Product_NC = False And Temp_Product_RE_Anywhere = False And Temp_Product_eReq = False And Temp_Product_BBNC = False Then
             ' This fires only when nothing selected was found. A single selected product that is
             ' missing is not flagged here.
             gvStatusText = gvStatusText & vbCrLf & vbTab & "*** Fatal Error: Installation details could not be retrieved because no valid product(s) are installed ***"

@@ -11,9 +11,9 @@ Partial Public Class Form_Main
         ' Any result other than Cancel takes the selected path, so callers must treat an empty
         ' string as "no folder chosen".
         If dresult <> Windows.Forms.DialogResult.Cancel Then
-            gvInstallpath_WebProdTemp = FolderBrowserDialog_WebProducts.SelectedPath
+            gvInstallPath_WebProdTemp = FolderBrowserDialog_WebProducts.SelectedPath
         Else
-            gvInstallpath_WebProdTemp = ""
+            gvInstallPath_WebProdTemp = ""
         End If
         FolderBrowserDialog_WebProducts.SelectedPath = ""  'reset so it prompts each time without remembering last selection
     End Sub
@@ -54,14 +54,14 @@ Partial Public Class Form_Main
     End Sub
 
     ' show the syscheck FAQ
-    Private Sub LinkLabel_Explain1_LinkClicked_1(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel_Explain1.LinkClicked
+    Private Sub LinkLabel_Explain1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel_Explain1.LinkClicked
         Form_Explanation.Show()
     End Sub
 
     ' copies the log error to the clipboard
     Private Sub LinkLabel_ClipboardCopy_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel_ClipboardCopy.LinkClicked
         'save the status
-        gvTemp = StatusStripLabel1.Text
+        gvStatusBeforeCopy = StatusStripLabel1.Text
 
         ' Stay disabled until Timer1 ticks. A second click before then would save "Copied to
         ' clipboard.." as the status to restore.
@@ -132,7 +132,7 @@ Partial Public Class Form_Main
     'reset the clipboard copy link
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         ' Put back the status text that was saved before the clipboard copy.
-        StatusStripLabel1.Text = gvTemp
+        StatusStripLabel1.Text = gvStatusBeforeCopy
         ' Stop the timer so the status is restored only once per copy.
         Me.Timer1.Enabled = False
         Me.LinkLabel_ClipboardCopy.Enabled = True

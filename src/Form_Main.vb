@@ -157,8 +157,8 @@ Partial Public Class Form_Main
 
     Private Sub Button_Next3_Click(sender As Object, e As EventArgs) Handles Button_Next3.Click
         Dim IsCriticalError As Boolean = False
-        Dim MsgOK As Boolean
-        MsgOK = False
+        Dim BlankLogLocation As Boolean
+        BlankLogLocation = False
         ' This is only tested when both logs are on and the paths are non-blank. The duplicate and
         ' blank-location cases exclude each other, so at most one of these messages appears per
         ' click.
@@ -170,17 +170,17 @@ Partial Public Class Form_Main
                             "PermFlash NTFS :: Error!",
                             MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End If
-        ' MsgOK makes sure the blank-location message is shown once, even when both log paths are
-        ' blank.
+        ' BlankLogLocation makes sure the blank-location message is shown once, even when both log
+        ' paths are blank.
         If ((CheckBox_LogAll.Checked = True) AndAlso (TextBox_LogAll.Text = "")) Then
             IsCriticalError = True
-            MsgOK = True
+            BlankLogLocation = True
         End If
         If ((CheckBox_LogErr.Checked = True) AndAlso (TextBox_LogErr.Text = "")) Then
             IsCriticalError = True
-            MsgOK = True
+            BlankLogLocation = True
         End If
-        If MsgOK Then
+        If BlankLogLocation Then
             MessageBox.Show("Error: Blank Log Location" & vbCrLf & vbCrLf &
                             "Description: You have selected to log NTFS changes and/or errors to a file, but have not provided a location to save the file(s) to." & vbCrLf & vbCrLf &
                             "Solution: Either uncheck the log file option(s), or click the elipses (...) button to the right of the logging option and specify a file location and name." & vbCrLf & vbCrLf &
@@ -312,21 +312,21 @@ Partial Public Class Form_Main
     ''' the checked product boxes, and Next2 is enabled exactly when the count is above zero. This
     ''' relies on CheckedChanged firing once per real change.
     ''' </summary>
-    Private Function CheckSelectedProducts(SelectedProductCheckboxName)
-        Dim GVProductStatus As Boolean
-        If SelectedProductCheckboxName.Checked = True Then
-            GVProductStatus = True
+    Private Function CheckSelectedProducts(SelectedProductCheckbox)
+        Dim ProductStatus As Boolean
+        If SelectedProductCheckbox.Checked = True Then
+            ProductStatus = True
             gvProductSelected = gvProductSelected + 1
             Button_Next2.Enabled = True
         Else
-            GVProductStatus = False
+            ProductStatus = False
             ' The guard keeps the counter from going below zero.
             If Not (gvProductSelected = 0) Then
                 gvProductSelected = gvProductSelected - 1
                 If gvProductSelected = 0 Then Button_Next2.Enabled = False
             End If
         End If
-        Return GVProductStatus
+        Return ProductStatus
     End Function
 
     Private Sub QuitProgram()
@@ -349,11 +349,11 @@ Partial Public Class Form_Main
     ''' so it comes back as Object.
     ''' </summary>
     Private Function CheckInstalledProducts(ByVal registryGUID As String, ByVal ProductName As String)
-        Dim valPRODxLocation As String = Nothing
+        Dim valDisplayName As String = Nothing
         Dim myInstallRegistryLocation As String = Nothing
-        Dim gvProductInstalled As Boolean = False
+        Dim ProductInstalled As Boolean = False
 
-        If gvOS_64Bit Then
+        If gvOS_64bit Then
             myInstallRegistryLocation = gvInstallRegistryLocationx64
         Else
             myInstallRegistryLocation = gvInstallRegistryLocationx86
@@ -361,22 +361,22 @@ Partial Public Class Form_Main
 
         ' The GUID is appended directly to the base location, so that location must end with a
         ' backslash. GetValue returns Nothing for a missing key.
-        valPRODxLocation = My.Computer.Registry.GetValue(myInstallRegistryLocation & registryGUID, "DisplayName", Nothing)
+        valDisplayName = My.Computer.Registry.GetValue(myInstallRegistryLocation & registryGUID, "DisplayName", Nothing)
         ' Nothing = "" is True in Visual Basic, so a missing key and an empty DisplayName are both
         ' treated as not installed.
-        If valPRODxLocation = "" Then
+        If valDisplayName = "" Then
             ' A missing gvGUID_BBNC1 or gvGUID_FE1 is not reported and does not set
             ' gvErrorsEncountered; the function just returns False, and the second GUID is checked.
             If Not (registryGUID = gvGUID_BBNC1 Or registryGUID = gvGUID_FE1) Then
                 gvErrorsEncountered = True
                 gvStatusText = gvStatusText & vbCrLf & vbTab & "*** Fatal Error: " & ProductName & " is not installed or has not been detected ***"
-                gvProductInstalled = False
+                ProductInstalled = False
             End If
         Else
             gvStatusText = gvStatusText & vbCrLf & vbTab & "[REG] " & ProductName & " has been detected and appears to be installed"
-            gvProductInstalled = True
+            ProductInstalled = True
         End If
-        Return gvProductInstalled
+        Return ProductInstalled
     End Function
 
     ''' <summary>

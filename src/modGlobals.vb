@@ -51,7 +51,7 @@ Module modGlobals
     ''' <summary>
     ''' Set by ThreadProc. An empty string means the folder dialog was cancelled.
     ''' </summary>
-    Friend gvInstallpath_WebProdTemp As String = ""
+    Friend gvInstallPath_WebProdTemp As String = ""
     ' BBNC
     Friend gvInstallPath_BBNC_BBNCService As String = ""
     Friend gvInstallPath_BBNC_NetCommunity As String = ""
@@ -122,8 +122,8 @@ Module modGlobals
     ''' </summary>
     Friend gvIISOverride As Boolean = False
 
-    'used for clearing the clipboard after copying to clipboard w/o disrupting user
-    Friend gvTemp As String = ""
+    'the status bar text that is put back after copying to the clipboard
+    Friend gvStatusBeforeCopy As String = ""
 
     'ToolTips
     Friend gvIISDetectionToolTip As String = "This setting allows the user to be prompted to manually browse to the installation" & vbCrLf & _
