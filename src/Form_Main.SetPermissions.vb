@@ -620,18 +620,18 @@ Partial Public Class Form_Main
             If gvLog_ErrFile = "" Then
                 myOptionsStr = " /playfile " & Chr(34) & gvTempDir & "\PermFlashPlayFile.txt" & Chr(34)
             Else
-                ' Chr(61) is "=". The log options take their path after "=", while /playfile takes
-                ' its path after a space.
-                myOptionsStr = " /errorlog" & Chr(61) & Chr(34) & gvLog_ErrFile & Chr(34) & _
+                ' The log options take their path after "=", while /playfile takes its path after a
+                ' space.
+                myOptionsStr = " /errorlog=" & Chr(34) & gvLog_ErrFile & Chr(34) & _
                     " /playfile " & Chr(34) & gvTempDir & "\PermFlashPlayFile.txt" & Chr(34)
             End If
         Else
             If gvLog_ErrFile = "" Then
-                myOptionsStr = " /outputlog" & Chr(61) & Chr(34) & gvLog_AllFile & Chr(34) & _
+                myOptionsStr = " /outputlog=" & Chr(34) & gvLog_AllFile & Chr(34) & _
                     " /playfile " & Chr(34) & gvTempDir & "\PermFlashPlayFile.txt" & Chr(34)
             Else
-                myOptionsStr = " /outputlog" & Chr(61) & Chr(34) & gvLog_AllFile & Chr(34) & _
-                    " /errorlog" & Chr(61) & Chr(34) & gvLog_ErrFile & Chr(34) & _
+                myOptionsStr = " /outputlog=" & Chr(34) & gvLog_AllFile & Chr(34) & _
+                    " /errorlog=" & Chr(34) & gvLog_ErrFile & Chr(34) & _
                     " /playfile " & Chr(34) & gvTempDir & "\PermFlashPlayFile.txt" & Chr(34)
             End If
         End If
