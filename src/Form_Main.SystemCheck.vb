@@ -791,12 +791,12 @@ Partial Public Class Form_Main
             If gvIISOverride = False Then
                 BackgroundWorker_CheckSystem.ReportProgress(87, gvStatusText)
                 'Do WMI Query for RE:Anywhere REWeb70
-                Dim temp_WMI_Location As String = "."
+                Dim temp_Location_WMI As String = "."
                 Dim temp_ObjWMILocator, temp_ColItems, temp_ObjWMIService, temp_ObjItem As Object
                 Try
                     'begin WMI query
                     temp_ObjWMILocator = CreateObject("WbemScripting.SWbemLocator")
-                    temp_ObjWMIService = temp_ObjWMILocator.ConnectServer(temp_WMI_Location, "root/MicrosoftIISv2")
+                    temp_ObjWMIService = temp_ObjWMILocator.ConnectServer(temp_Location_WMI, "root/MicrosoftIISv2")
                     temp_ColItems = temp_ObjWMIService.ExecQuery("SELECT Path FROM IIsWebVirtualDirSetting WHERE Name LIKE '%REWeb70'")
                     For Each temp_ObjItem In temp_ColItems
                         gvInstallPath_REWeb = temp_ObjItem.PATH
