@@ -470,10 +470,10 @@ Partial Public Class Form_Main
                             ' Path=" and adding 6 skips those six characters, so Strings.Right
                             ' keeps C:\Web\FAWeb7" with its quote. Its last 8 characters are
                             ' \FAWeb7", so the line is accepted, and Strings.Left drops the quote
-                            ' to give C:\Web\FAWeb7. Path="C:\Web\FAWeb7\" passes too, and its backslash
-                            ' is trimmed with the others below. Any text after the closing quote makes the
-                            ' end test fail and the line is ignored. Each accepted line overwrites
-                            ' the path, so the last match in the file wins.
+                            ' to give C:\Web\FAWeb7. Path="C:\Web\FAWeb7\" passes too, and its
+                            ' backslash is trimmed with the others below. Any text after the closing
+                            ' quote makes the end test fail and the line is ignored. Each accepted
+                            ' line overwrites the path, so the last match in the file wins.
                             Temp_MetabaseLine = objReader.ReadLine()
 
                             'look for IIsWebVirtualDir location
